@@ -327,7 +327,7 @@ Public Class wsp_masivo
 
         Try
             ' URL del archivo en el servidor
-            Dim url As String = "https://www.talletia.example/download/EXCEL_ENVIO_MASIVO_WHATSAPP.xlsx"
+            Dim url As String = System.Configuration.ConfigurationManager.AppSettings("UrlPlantilla")
 
             ' Abrir el archivo desde el servidor
             System.Diagnostics.Process.Start(url)
@@ -460,7 +460,7 @@ Public Class wsp_masivo
 
             If driver Is Nothing Then
                 ConfigurarDriver()
-                driver.Navigate().GoToUrl("https://web.whatsapp.com/")
+                driver.Navigate().GoToUrl(System.Configuration.ConfigurationManager.AppSettings("UrlWhatsApp"))
             End If
 
             ' Esperar a que WhatsApp Web cargue y desaparezca el elemento de inicio de sesión
@@ -673,7 +673,7 @@ Public Class wsp_masivo
     ''' call charges it again. Network errors surface to the caller wrapped in AggregateException.
     ''' </summary>
     Public Sub Descontar_Credito(ByVal userid As String, ByVal cantidad As Integer)
-        Dim url As String = "https://talletia.example/wsp_masivo/descuenta.php"
+        Dim url As String = System.Configuration.ConfigurationManager.AppSettings("UrlCredito")
 
         Console.WriteLine("Descontando credito: " & cantidad & " Usuario: " & userid)
 
