@@ -47,8 +47,9 @@ Public NotInheritable Class Entorno
         MEMORY_USUARIO = "prueba"
         MEMORY_USERID = "u1"
         MEMORY_CREDITO = 50
-        Form = AbrirConMain()
-        CreditoAlAbrir = EnUI(Function() Form.tlblcredito.Text)
+        Dim ventana = AbrirConMain()
+        CreditoAlAbrir = CStr(ventana.Invoke(Function() ventana.tlblcredito.Text))
+        Form = ventana
     End Sub
 
     Public Shared Sub IniciarServidor()
@@ -109,12 +110,16 @@ Public NotInheritable Class Entorno
 End Class
 
 Public Module Espera
-    ''' <summary>Starts wsp_masivo.Main on an STA thread and returns the window once it shows.</summary>
+    ''' <summary>Starts wsp_masivo.Main on an STA thread and returns the window once it has loaded.</summary>
     Public Function AbrirConMain() As wsp_masivo
         Dim hilo As New Thread(AddressOf wsp_masivo.Main) With {.IsBackground = True}
         hilo.SetApartmentState(ApartmentState.STA)
         hilo.Start()
-        Return Esperar(Function() Application.OpenForms.OfType(Of wsp_masivo).FirstOrDefault(Function(f) f.Visible))
+        Dim ventana = Esperar(Function() Application.OpenForms.OfType(Of wsp_masivo).FirstOrDefault(Function(f) f.IsHandleCreated))
+        ' Its message loop answers only once Load has run.
+        ventana.Invoke(New MethodInvoker(Sub()
+                                         End Sub))
+        Return ventana
     End Function
 
     Public Function Esperar(Of T As Class)(buscar As Func(Of T), Optional segundos As Integer = 30) As T
