@@ -310,11 +310,14 @@ Public Class wsp_masivo
 
 
         Descontar_Credito(MEMORY_USERID, conteo_enviados)
+        Dim navegador As ChromeDriver = driver
         ' Abort raises ThreadAbortException in the worker. Its outer Catch clears driver, and the
         ' exception is re-raised when that Catch ends.
         envioThread.Abort()
-        ' Clearing the reference makes the next Start build a new ChromeDriver through
-        ' ConfigurarDriver.
+        envioThread.Join()
+        ' The browser holds the fixed profile, so it is closed; clearing the reference makes the
+        ' next Start build a new ChromeDriver through ConfigurarDriver.
+        If navegador IsNot Nothing Then navegador.Quit()
         driver = Nothing
 
     End Sub

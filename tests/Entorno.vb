@@ -2,6 +2,8 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
+Imports System.Runtime.InteropServices
+Imports OfficeOpenXml
 Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -43,6 +45,10 @@ Public NotInheritable Class Entorno
         File.WriteAllText(Path.Combine(urls, "xdg-open"), $"#!/bin/sh{vbLf}echo ""$1"" >> '{Abiertas}'{vbLf}")
         Ejecutar("sh", $"-c ""chmod +x '{urls}/xdg-open' && '{Raiz}/stubs/abrir-url' --poner '{urls}' '{Base}/download/EXCEL_ENVIO_MASIVO_WHATSAPP.xlsx' https://whatmas.talletia.example""")
         Environment.SetEnvironmentVariable("PATH", urls & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim arquitectura = If(RuntimeInformation.OSArchitecture = Architecture.Arm64, "arm64", "x64")
+        Dim manager = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "runtimes", "linux-" & arquitectura, "native", "selenium-manager")
+        Ejecutar("chmod", $"+x ""{manager}""")
+        Environment.SetEnvironmentVariable("SE_MANAGER_PATH", manager)
 
         MEMORY_USUARIO = "prueba"
         MEMORY_USERID = "u1"
@@ -85,6 +91,29 @@ Public NotInheritable Class Entorno
         Form.BeginInvoke(New Action(AddressOf boton.PerformClick))
     End Sub
 
+    ''' <summary>Writes an .xlsx whose rows are these cells (an empty row stays blank) and loads it with "Examinar Excel".</summary>
+    Public Shared Sub CargarHoja(ParamArray filas As String()())
+        ExcelPackage.LicenseContext = LicenseContext.Commercial
+        Dim ruta = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xlsx")
+        Using paquete As New ExcelPackage()
+            Dim hoja = paquete.Workbook.Worksheets.Add("Hoja1")
+            For fila = 0 To filas.Length - 1
+                For columna = 0 To filas(fila).Length - 1
+                    hoja.Cells(fila + 1, columna + 1).Value = filas(fila)(columna)
+                Next
+            Next
+            paquete.SaveAs(New FileInfo(ruta))
+        End Using
+        Clic(Form.btnExcel)
+        ElegirArchivo(ruta)
+    End Sub
+
+    ''' <summary>A right-click on a row of the grid, as the mouse gives it.</summary>
+    Public Shared Sub ClicDerecho(fila As Integer)
+        Dim args As New DataGridViewCellMouseEventArgs(0, fila, 5, 5, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+        EnUI(Sub() GetType(DataGridView).GetMethod("OnCellMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form.DataGridView1, {args}))
+    End Sub
+
     Private Shared Function Dialogo(tipo As String) As Form
         Return Esperar(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = tipo AndAlso f.Visible))
     End Function
@@ -102,10 +131,14 @@ Public NotInheritable Class Entorno
     ''' <summary>Waits for the open-file dialog, types the path and presses Open.</summary>
     Public Shared Sub ElegirArchivo(ruta As String)
         Dim abrir = Dialogo("DialogForm")
-        EnUI(Sub()
-                 abrir.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
-                 abrir.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-             End Sub)
+        ' While it opens, the dialog may clear its box again: type until it closes.
+        Do
+            EnUI(Sub()
+                     abrir.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
+                     abrir.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                 End Sub)
+            Thread.Sleep(200)
+        Loop While EnUI(Function() abrir.Visible)
     End Sub
 End Class
 
