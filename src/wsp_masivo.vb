@@ -833,7 +833,9 @@ Public Class wsp_masivo
         ' Eliminar las filas con fondo verde del DataGridView
         For i As Integer = DataGridView1.Rows.Count - 1 To 0 Step -1
             If DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.Green Then
-                DataGridView1.Rows.RemoveAt(i)
+                ' The row goes through its bound DataRowView: Mono's Rows.RemoveAt on a bound grid
+                ' removes the wrong row and drops the other rows' colours.
+                CType(DataGridView1.Rows(i).DataBoundItem, DataRowView).Delete()
             End If
         Next
     End Sub
