@@ -26,6 +26,6 @@ Public Class EnlacesTests
     <Fact>
     Public Sub Job12_EnlaceAbreLaPaginaDelProducto()
         Entorno.EnUI(Sub() Entorno.Form.ToolStripStatusLabel5.PerformClick())
-        Esperar(Function() If(File.Exists(Entorno.Abiertas) AndAlso File.ReadAllLines(Entorno.Abiertas).Contains("https://whatmas.talletia.example"), "", Nothing))
+        Esperar(Function() If(File.ReadAllLines(Entorno.Abiertas).Contains("https://whatmas.talletia.example"), "", Nothing))
     End Sub
 End Class

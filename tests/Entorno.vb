@@ -114,6 +114,11 @@ Public NotInheritable Class Entorno
         EnUI(Sub() GetType(DataGridView).GetMethod("OnCellMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form.DataGridView1, {args}))
     End Sub
 
+    ''' <summary>The grid's rows by colour, top down.</summary>
+    Public Shared Function Colores() As Color()
+        Return EnUI(Function() Form.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DefaultCellStyle.BackColor).ToArray())
+    End Function
+
     Private Shared Function Dialogo(tipo As String) As Form
         Return Esperar(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = tipo AndAlso f.Visible))
     End Function

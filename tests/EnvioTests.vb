@@ -8,15 +8,28 @@ Public Class EnvioTests
     Private Const NoRegistrado As String = "51911111111"
     Private ReadOnly f As wsp_masivo = Entorno.Form
 
-    ''' <summary>Starts a send as the user does, answering Yes, and waits until the worker ends.</summary>
-    Private Sub Enviar()
+    ''' <summary>Starts a send as the user does, answering Yes, and returns its worker.</summary>
+    Private Function Iniciar() As Thread
         ' The worker ends by waiting for Enter before it closes the browser.
         Console.SetIn(New StringReader(vbLf))
         Dim anterior = Trabajador()
         Entorno.Clic(f.Button2)
         Assert.StartsWith("¿Estás seguro", Entorno.Responder("Yes"))
-        Dim hilo = Esperar(Function() If(Trabajador() Is anterior, Nothing, Trabajador()))
-        Assert.True(hilo.Join(TimeSpan.FromMinutes(3)))
+        Return Esperar(Function() If(Trabajador() Is anterior, Nothing, Trabajador()))
+    End Function
+
+    Private Sub Enviar()
+        Assert.True(Iniciar().Join(TimeSpan.FromMinutes(3)))
+    End Sub
+
+    ''' <summary>Credit 50, no media, and the user to charge.</summary>
+    Private Sub Preparar(usuario As String, soloEnBlanco As Boolean)
+        MEMORY_USERID = usuario
+        Entorno.EnUI(Sub()
+                         f.tlblcredito.Text = "50"
+                         f.CheckBox1.Checked = False
+                         f.cbxSinEnviar.Checked = soloEnBlanco
+                     End Sub)
     End Sub
 
     Private Function Trabajador() As Thread
@@ -26,10 +39,6 @@ Public Class EnvioTests
     ''' <summary>The chromedriver processes now running: one a browser that Selenium opened.</summary>
     Private Shared Function Drivers() As HashSet(Of Integer)
         Return New HashSet(Of Integer)(Process.GetProcessesByName("chromedriver").Select(Function(p) p.Id))
-    End Function
-
-    Private Function Colores() As Color()
-        Return Entorno.EnUI(Function() f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DefaultCellStyle.BackColor).ToArray())
     End Function
 
     <Fact>
@@ -58,39 +67,28 @@ Public Class EnvioTests
     <Fact>
     Public Sub Job9_CancelarCobraLoEnviadoYElSiguienteInicioAbreOtroNavegador()
         Entorno.CargarHoja({"NUMERO", "NOMBRE", "MENSAJE"}, {Registrado, "Ana", "Uno"}, {Registrado, "Ana", "Dos"}, {Registrado, "Ana", "Tres"})
-        Entorno.EnUI(Sub()
-                         f.tlblcredito.Text = "50"
-                         f.CheckBox1.Checked = False
-                         f.cbxSinEnviar.Checked = True
-                     End Sub)
-        MEMORY_USERID = "u9"
-        Console.SetIn(New StringReader(vbLf))
-        Entorno.Clic(f.Button2)
-        Entorno.Responder("Yes")
-        Esperar(Function() If(Colores().FirstOrDefault() = Color.Green, "", Nothing), 120)
+        Preparar("u9", soloEnBlanco:=True)
+        Dim hilo = Iniciar()
+        Esperar(Function() If(Entorno.Colores().FirstOrDefault() = Color.Green, "", Nothing), 120)
         Entorno.EnUI(Sub() f.Button5.PerformClick())
+        Assert.False(hilo.IsAlive)
         Assert.Contains("u9" & vbTab & "1", Entorno.Leer("/cargos").Split(CChar(vbLf)))
         Assert.Equal("49", f.tlblcredito.Text)
         Assert.True(f.Button2.Enabled)
         Assert.False(f.Button5.Enabled)
 
         Enviar()
-        Assert.Equal({Color.Green, Color.Green, Color.Green}, Colores())
+        Assert.Equal({Color.Green, Color.Green, Color.Green}, Entorno.Colores())
     End Sub
 
     <Fact>
     Public Sub Job8_EnvioDeTextoYLuegoDeMediaSoloAFilasEnBlanco()
         Entorno.CargarHoja({"NUMERO", "NOMBRE", "MENSAJE"}, {Registrado, "Ana", "Hola Ana"}, {NoRegistrado, "Beto", "Hola Beto"}, {"51900000001", "Carla", ""})
-        Entorno.EnUI(Sub()
-                         f.tlblcredito.Text = "50"
-                         f.CheckBox1.Checked = False
-                         f.cbxSinEnviar.Checked = False
-                     End Sub)
-        MEMORY_USERID = "u8"
+        Preparar("u8", soloEnBlanco:=False)
         Dim antes = Entorno.Leer("/enviados")
         Dim abiertos = Drivers()
         Enviar()
-        Assert.Equal({Color.Green, Color.Red, Color.Red}, Colores())
+        Assert.Equal({Color.Green, Color.Red, Color.Red}, Entorno.Colores())
         Assert.Contains(NoRegistrado, f.lstNoexisten.Items.Cast(Of String))
         Assert.Equal(antes & If(antes = "", "", vbLf) & $"{Registrado}{vbTab}Hola Ana{vbTab}{vbTab}0", Entorno.Leer("/enviados"))
         Assert.Contains("u8" & vbTab & "1", Entorno.Leer("/cargos").Split(CChar(vbLf)))
@@ -111,7 +109,7 @@ Public Class EnvioTests
         Entorno.ElegirArchivo(imagen)
         antes = Entorno.Leer("/enviados")
         Enviar()
-        Assert.Equal({Color.Green, Color.Red, Color.Red}, Colores())
+        Assert.Equal({Color.Green, Color.Red, Color.Red}, Entorno.Colores())
         Assert.Equal(antes & vbLf & $"{Registrado}{vbTab}Hola Ana{vbTab}{Path.GetFileName(imagen)}{vbTab}{New FileInfo(imagen).Length}", Entorno.Leer("/enviados"))
         Assert.Equal("48", f.tlblcredito.Text)
     End Sub

@@ -11,10 +11,6 @@ Public Class HojaTests
         Return Entorno.EnUI(Function() f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(columna).Value)).ToArray())
     End Function
 
-    Private Function Colores() As Color()
-        Return Entorno.EnUI(Function() f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DefaultCellStyle.BackColor).ToArray())
-    End Function
-
     Private Shared Function Archivo(extension As String) As String
         Return Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & extension)
     End Function
@@ -89,13 +85,13 @@ Public Class HojaTests
         Entorno.ClicDerecho(1)
         Assert.True(Entorno.EnUI(Function() f.DataGridView1.Rows(1).Selected AndAlso Not f.DataGridView1.Rows(4).Selected))
         Entorno.EnUI(Sub() f.RojoToolStripMenuItem.PerformClick())
-        Assert.Equal(Color.Red, Colores()(1))
+        Assert.Equal(Color.Red, Entorno.Colores()(1))
         Entorno.EnUI(Sub() f.SinColorToolStripMenuItem.PerformClick())
-        Assert.Equal(Color.White, Colores()(1))
+        Assert.Equal(Color.White, Entorno.Colores()(1))
         Entorno.EnUI(Sub() f.VerdeToolStripMenuItem.PerformClick())
         Entorno.ClicDerecho(3)
         Entorno.EnUI(Sub() f.VerdeToolStripMenuItem.PerformClick())
-        Assert.Equal({Color.Empty, Color.Green, Color.Empty, Color.Green, Color.Empty}, Colores())
+        Assert.Equal({Color.Empty, Color.Green, Color.Empty, Color.Green, Color.Empty}, Entorno.Colores())
 
         ' Job 7: green rows go, the others stay, and the total follows.
         Entorno.EnUI(Sub() f.btnEliminarYaenviados.PerformClick())
