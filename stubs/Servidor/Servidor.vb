@@ -67,9 +67,10 @@ Public Class Servidor
                 Escribir(respuesta, "OK", "text/plain")
             Case "/enviados"
                 Escribir(respuesta, Lista(enviados), "text/plain")
-            Case "/", "/numeros"
-                Dim archivo = If(pedido.Url.AbsolutePath = "/", "whatsapp.html", "numeros.txt")
-                Escribir(respuesta, File.ReadAllText(Path.Combine(carpeta, archivo)), "text/html")
+            Case "/"
+                Escribir(respuesta, File.ReadAllText(Path.Combine(carpeta, "whatsapp.html")), "text/html")
+            Case "/numeros"
+                Escribir(respuesta, File.ReadAllText(Path.Combine(carpeta, "numeros.txt")), "text/plain")
             Case "/download/EXCEL_ENVIO_MASIVO_WHATSAPP.xlsx"
                 Dim bytes = File.ReadAllBytes(Path.Combine(carpeta, "EXCEL_ENVIO_MASIVO_WHATSAPP.xlsx"))
                 respuesta.ContentType = "application/vnd.openxmlformats-officedocument.spreadsheetml.sheet"
