@@ -246,9 +246,13 @@ Public Class wsp_masivo
 
             If IsImageFile(archivoPath) Then
                 ' Image.FromFile keeps the file open while the image lives. Each call loads a
-                ' separate Image object.
+                ' separate Image object; the ones shown before are released once replaced.
+                Dim anteriores As Image() = {imgwsp.Image, imgprevia.Image}
                 imgwsp.Image = Image.FromFile(archivoPath)
                 imgprevia.Image = Image.FromFile(archivoPath)
+                For Each anterior As Image In anteriores
+                    anterior?.Dispose()
+                Next
 
                 Dim imagen As Image = imgwsp.Image
 
