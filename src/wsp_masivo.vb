@@ -314,14 +314,12 @@ Public Class wsp_masivo
 
 
         Descontar_Credito(MEMORY_USERID, conteo_enviados)
-        Dim navegador As ChromeDriver = driver
-        ' Abort raises ThreadAbortException in the worker. Its outer Catch clears driver, and the
-        ' exception is re-raised when that Catch ends.
+        ' Abort raises ThreadAbortException in the worker. Its outer Catch quits the browser and
+        ' clears driver, and the exception is re-raised when that Catch ends. Join waits for that.
         envioThread.Abort()
         envioThread.Join()
-        ' The browser holds the fixed profile, so it is closed; clearing the reference makes the
-        ' next Start build a new ChromeDriver through ConfigurarDriver.
-        If navegador IsNot Nothing Then navegador.Quit()
+        ' Clearing the reference makes the next Start build a new ChromeDriver through
+        ' ConfigurarDriver.
         driver = Nothing
 
     End Sub
@@ -499,7 +497,10 @@ Public Class wsp_masivo
             Dim tiempoEspera As Integer = Convert.ToInt32(nudTiempo.Value)
             ' Esperar 3 segundos antes de buscar otro contacto
             Thread.Sleep(TimeSpan.FromSeconds(3))
-            For Each row As DataGridViewRow In DataGridView1.Rows
+            ' The rows are copied on the window's thread, so btnEliminarYaenviados may remove rows
+            ' meanwhile without ending or shifting the loop; a row removed by then is not sent.
+            For Each row As DataGridViewRow In Me.Invoke(Function() DataGridView1.Rows.Cast(Of DataGridViewRow)().ToArray())
+                If Not Me.Invoke(Function() DataGridView1.Rows.Contains(row)) Then Continue For
                 ' With cbxSinEnviar checked, green and red rows are skipped even before the stop
                 ' flag is read. Unchecked, every row is sent again.
                 If row.DefaultCellStyle.BackColor = Color.Green Or row.DefaultCellStyle.BackColor = Color.Red Then
@@ -523,9 +524,9 @@ Public Class wsp_masivo
                 ' Rows with a blank number or message turn red without any browser action. They
                 ' are not counted and not added to lstNoexisten.
                 If (numero = "") Then
-                    row.DefaultCellStyle.BackColor = System.Drawing.Color.Red
+                    Me.Invoke(Sub() row.DefaultCellStyle.BackColor = System.Drawing.Color.Red)
                 ElseIf mensaje = "" Then
-                    row.DefaultCellStyle.BackColor = System.Drawing.Color.Red
+                    Me.Invoke(Sub() row.DefaultCellStyle.BackColor = System.Drawing.Color.Red)
                 Else
                     Try
                         Dim acciones As New Actions(driver)
@@ -551,7 +552,7 @@ Public Class wsp_masivo
                             ' number was found.
                             Dim elementExiste = driver.FindElement(By.XPath("//*[@id='app']/div/div[3]/div/div[2]/div[1]/span/div/span/div/div[2]//span[@class='_ao3e']"))
                             Console.WriteLine("si no encontro el numero .")
-                            row.DefaultCellStyle.BackColor = System.Drawing.Color.Red
+                            Me.Invoke(Sub() row.DefaultCellStyle.BackColor = System.Drawing.Color.Red)
                             AgregarItemALstNoexisten(numero)
 
 
@@ -621,8 +622,9 @@ Public Class wsp_masivo
                         End If
 
                         ' A row is marked green and counted only after the send click returned
-                        ' without an exception. The count is what Descontar_Credito charges.
-                        row.DefaultCellStyle.BackColor = System.Drawing.Color.Green
+                        ' without an exception, the colour on the window's thread. The count is what
+                        ' Descontar_Credito charges.
+                        Me.Invoke(Sub() row.DefaultCellStyle.BackColor = System.Drawing.Color.Green)
                         conteo_enviados = conteo_enviados + 1
                         ' Esperar 1 segundo antes de buscar otro contacto
                         Thread.Sleep(TimeSpan.FromSeconds(1))
@@ -630,7 +632,8 @@ Public Class wsp_masivo
                         Thread.Sleep(TimeSpan.FromSeconds(tiempoEspera))
 
 
-                        Console.WriteLine("Enviando mensaje a: " & row.Cells(0).Value.ToString())
+                        ' The number read before: a sent row may be deleted during the wait.
+                        Console.WriteLine("Enviando mensaje a: " & numero)
 
                     Catch ex As WebDriverException
                         driver.Quit()
@@ -658,6 +661,8 @@ Public Class wsp_masivo
             SetButton5Enabled(False)
 
         Catch ex As Exception
+            ' The browser holds the fixed profile, so it is closed before the reference is dropped.
+            If driver IsNot Nothing Then driver.Quit()
             driver = Nothing
             Logger.LogError("error envio: " + ex.Message.ToString())
         End Try

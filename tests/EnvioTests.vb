@@ -70,15 +70,29 @@ Public Class EnvioTests
         Preparar("u9", soloEnBlanco:=True)
         Dim hilo = Iniciar()
         Esperar(Function() If(Entorno.Colores().FirstOrDefault() = Color.Green, "", Nothing), 120)
+        ' Sent rows deleted mid-run: the run goes on with the rows left.
+        Entorno.EnUI(Sub() f.btnEliminarYaenviados.PerformClick())
+        Esperar(Function() If(Entorno.Colores().FirstOrDefault() = Color.Green, "", Nothing), 60)
         Entorno.EnUI(Sub() f.Button5.PerformClick())
         Assert.False(hilo.IsAlive)
-        Assert.Contains("u9" & vbTab & "1", Entorno.Leer("/cargos").Split(CChar(vbLf)))
-        Assert.Equal("49", f.tlblcredito.Text)
+        Assert.Contains("u9" & vbTab & "2", Entorno.Leer("/cargos").Split(CChar(vbLf)))
+        Assert.Equal("48", f.tlblcredito.Text)
         Assert.True(f.Button2.Enabled)
         Assert.False(f.Button5.Enabled)
 
-        Enviar()
-        Assert.Equal({Color.Green, Color.Green, Color.Green}, Entorno.Colores())
+        ' The next start opens a browser; the charge at the end fails, and that browser still closes.
+        Dim abiertos = Drivers()
+        hilo = Iniciar()
+        Esperar(Function() If(Entorno.Colores().All(Function(c) c = Color.Green), "", Nothing), 120)
+        Entorno.Servidor.Detener()
+        Try
+            Assert.True(hilo.Join(TimeSpan.FromMinutes(1)))
+        Finally
+            Entorno.IniciarServidor()
+        End Try
+        Assert.Empty(Drivers().Except(abiertos))
+        ' Unswapped by the failed charge, the buttons come back through Cancel, as the user does.
+        Entorno.EnUI(Sub() f.Button5.PerformClick())
     End Sub
 
     <Fact>
