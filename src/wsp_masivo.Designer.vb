@@ -61,8 +61,8 @@ Partial Class wsp_masivo
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.imgprevia = New System.Windows.Forms.PictureBox()
-        Me.txtheighimagen = New System.Windows.Forms.TextBox()
-        Me.txtwithimagen = New System.Windows.Forms.TextBox()
+        Me.txtheightimagen = New System.Windows.Forms.TextBox()
+        Me.txtwidthimagen = New System.Windows.Forms.TextBox()
         Me.lblPrevia = New System.Windows.Forms.Label()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
         Me.btnEliminarYaenviados = New System.Windows.Forms.Button()
@@ -358,8 +358,8 @@ Partial Class wsp_masivo
         Me.GroupBox3.Controls.Add(Me.Label4)
         Me.GroupBox3.Controls.Add(Me.Label3)
         Me.GroupBox3.Controls.Add(Me.imgprevia)
-        Me.GroupBox3.Controls.Add(Me.txtheighimagen)
-        Me.GroupBox3.Controls.Add(Me.txtwithimagen)
+        Me.GroupBox3.Controls.Add(Me.txtheightimagen)
+        Me.GroupBox3.Controls.Add(Me.txtwidthimagen)
         Me.GroupBox3.Controls.Add(Me.lblPrevia)
         Me.GroupBox3.Controls.Add(Me.CheckBox1)
         Me.GroupBox3.Controls.Add(Me.Button4)
@@ -430,29 +430,29 @@ Partial Class wsp_masivo
         Me.imgprevia.TabIndex = 18
         Me.imgprevia.TabStop = False
         '
-        'txtheighimagen
+        'txtheightimagen
         '
-        Me.txtheighimagen.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtheighimagen.Location = New System.Drawing.Point(82, 469)
-        Me.txtheighimagen.Margin = New System.Windows.Forms.Padding(1)
-        Me.txtheighimagen.MaxLength = 4
-        Me.txtheighimagen.Name = "txtheighimagen"
-        Me.txtheighimagen.Size = New System.Drawing.Size(41, 18)
-        Me.txtheighimagen.TabIndex = 11
-        Me.txtheighimagen.Text = "458"
-        Me.txtheighimagen.Visible = False
+        Me.txtheightimagen.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtheightimagen.Location = New System.Drawing.Point(82, 469)
+        Me.txtheightimagen.Margin = New System.Windows.Forms.Padding(1)
+        Me.txtheightimagen.MaxLength = 4
+        Me.txtheightimagen.Name = "txtheightimagen"
+        Me.txtheightimagen.Size = New System.Drawing.Size(41, 18)
+        Me.txtheightimagen.TabIndex = 11
+        Me.txtheightimagen.Text = "458"
+        Me.txtheightimagen.Visible = False
         '
-        'txtwithimagen
+        'txtwidthimagen
         '
-        Me.txtwithimagen.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtwithimagen.Location = New System.Drawing.Point(25, 469)
-        Me.txtwithimagen.Margin = New System.Windows.Forms.Padding(1)
-        Me.txtwithimagen.MaxLength = 4
-        Me.txtwithimagen.Name = "txtwithimagen"
-        Me.txtwithimagen.Size = New System.Drawing.Size(36, 18)
-        Me.txtwithimagen.TabIndex = 10
-        Me.txtwithimagen.Text = "458"
-        Me.txtwithimagen.Visible = False
+        Me.txtwidthimagen.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtwidthimagen.Location = New System.Drawing.Point(25, 469)
+        Me.txtwidthimagen.Margin = New System.Windows.Forms.Padding(1)
+        Me.txtwidthimagen.MaxLength = 4
+        Me.txtwidthimagen.Name = "txtwidthimagen"
+        Me.txtwidthimagen.Size = New System.Drawing.Size(36, 18)
+        Me.txtwidthimagen.TabIndex = 10
+        Me.txtwidthimagen.Text = "458"
+        Me.txtwidthimagen.Visible = False
         '
         'lblPrevia
         '
@@ -595,8 +595,8 @@ Partial Class wsp_masivo
     Friend WithEvents Label2 As Label
     Friend WithEvents ToolStripStatusLabel2 As ToolStripStatusLabel
     Friend WithEvents lblPrevia As Label
-    Friend WithEvents txtheighimagen As TextBox
-    Friend WithEvents txtwithimagen As TextBox
+    Friend WithEvents txtheightimagen As TextBox
+    Friend WithEvents txtwidthimagen As TextBox
     Friend WithEvents imgprevia As PictureBox
     Friend WithEvents Label4 As Label
     Friend WithEvents Label3 As Label

@@ -189,7 +189,7 @@ Public Class wsp_masivo
     ''' <summary>
     ''' Quitting the driver ends the browser and its driver process along with the window.
     ''' </summary>
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub wsp_masivo_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Cerrar el navegador abierto antes de salir
         If driver IsNot Nothing Then
             driver.Quit()
@@ -199,7 +199,7 @@ Public Class wsp_masivo
     ''' tlblcredito gets the starting credit. Button2 compares against it, and Descontar_Credito
     ''' subtracts from it after each successful report.
     ''' </summary>
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub wsp_masivo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
         ' Configurar el texto del título del formulario incluyendo la versión
@@ -262,8 +262,8 @@ Public Class wsp_masivo
 
                     ' Pixel size goes to the hidden width and height boxes; e.g. a 640×480 picture
                     ' writes "640" and "480".
-                    txtwithimagen.Text = anchoImagen.ToString()
-                    txtheighimagen.Text = altoImagen.ToString()
+                    txtwidthimagen.Text = anchoImagen.ToString()
+                    txtheightimagen.Text = altoImagen.ToString()
                     CheckBox1.Checked = True
                 Else
                     MessageBox.Show("No hay ninguna imagen cargada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -369,7 +369,7 @@ Public Class wsp_masivo
     ''' <summary>
     ''' Control characters pass so Backspace still works; any other non-digit key is dropped.
     ''' </summary>
-    Private Sub txtheighimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtheighimagen.KeyPress
+    Private Sub txtheighimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtheightimagen.KeyPress
         ' Permitir solo números en el campo de texto
         If Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             ' Marcar el evento como manejado para que el carácter no sea ingresado
@@ -377,7 +377,7 @@ Public Class wsp_masivo
         End If
     End Sub
 
-    Private Sub txtwithimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtwithimagen.KeyPress
+    Private Sub txtwithimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtwidthimagen.KeyPress
         ' Permitir solo números en el campo de texto
         If Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             ' Marcar el evento como manejado para que el carácter no sea ingresado
@@ -747,7 +747,7 @@ Public Class wsp_masivo
         Process.Start("https://whatmas.talletia.example")
     End Sub
 
-    Private Sub ToolStripStatusLabel6_Click(sender As Object, e As EventArgs) Handles tslblversion.Click
+    Private Sub tslblversion_Click(sender As Object, e As EventArgs) Handles tslblversion.Click
 
     End Sub
 

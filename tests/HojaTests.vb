@@ -40,8 +40,8 @@ Public Class HojaTests
                          Assert.Equal(imagen, f.txtImagen.Text)
                          Assert.Equal(New Size(40, 30), f.imgwsp.Image.Size)
                          Assert.Equal(New Size(40, 30), f.imgprevia.Image.Size)
-                         Assert.Equal("40", f.txtwithimagen.Text)
-                         Assert.Equal("30", f.txtheighimagen.Text)
+                         Assert.Equal("40", f.txtwidthimagen.Text)
+                         Assert.Equal("30", f.txtheightimagen.Text)
                          Assert.True(f.CheckBox1.Checked)
                          f.CheckBox1.Checked = False
                      End Sub)
@@ -53,7 +53,7 @@ Public Class HojaTests
         Entorno.EnUI(Sub()
                          Assert.Equal(video, f.txtImagen.Text)
                          Assert.True(f.CheckBox1.Checked)
-                         Assert.Equal("40", f.txtwithimagen.Text)
+                         Assert.Equal("40", f.txtwidthimagen.Text)
                      End Sub)
 
         Dim texto = Archivo(".txt")
@@ -63,7 +63,7 @@ Public Class HojaTests
         Assert.Equal("El archivo seleccionado no es una imagen ni un video válido.", Entorno.Responder("OK"))
 
         ' The width and height boxes take digits only.
-        For Each caja In {f.txtwithimagen, f.txtheighimagen}
+        For Each caja In {f.txtwidthimagen, f.txtheightimagen}
             For Each tecla In {"a"c, "5"c}
                 Dim args As New KeyPressEventArgs(tecla)
                 Entorno.EnUI(Sub() GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(caja, {args}))
