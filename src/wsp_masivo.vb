@@ -27,11 +27,6 @@ Imports OfficeOpenXml
 ''' button all read or write that color, so it is the only per-row status record.
 ''' </summary>
 Public Class wsp_masivo
-    Private version As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
-    Private nameapp As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name.ToString()
-
-    Private detener_envio As Boolean = False ' Variable booleana para detener el envío
-    Private iconoNotificacion As NotifyIcon = New NotifyIcon()
     ''' <summary>
     ''' Holds the thread running EnviarMensajes. Button2 refuses a second start while it IsAlive,
     ''' and Button5 aborts it.
@@ -469,8 +464,6 @@ Public Class wsp_masivo
             End If
 
             ' Esperar a que WhatsApp Web cargue y desaparezca el elemento de inicio de sesión
-            Dim wait As WebDriverWait = New WebDriverWait(driver, TimeSpan.FromSeconds(15))
-
             Dim sesionIniciada As Boolean = False
             ' FindElement throws NoSuchElementException while no editable element exists, so the
             ' loop sleeps 5 s and retries with no limit. Any other exception goes to the outer
@@ -543,7 +536,6 @@ Public Class wsp_masivo
 
                         searchBar.SendKeys(numero)  ' Ingresar el número de teléfono
                         Thread.Sleep(TimeSpan.FromSeconds(1))
-                        Dim validador As Boolean
 
                         Try
                             ' If this element is present after typing, the number is treated as
@@ -556,12 +548,10 @@ Public Class wsp_masivo
                             AgregarItemALstNoexisten(numero)
 
 
-                            validador = False
                             Continue For
                         Catch ex As NoSuchElementException
                             'AGREGADO PARA QUE SEA MAS RAPIDO-NRO OK
                             Logger.LogError("NUMERO OK" & numero)
-                            validador = True
 
                         End Try
 
