@@ -101,7 +101,6 @@ Public Class wsp_masivo
                 Return
             End If
 
-            ' Resto de tu código para iniciar el envío masivo
             conteo_enviados = 0
 
             If DataGridView1.Rows.Count = 0 Then
@@ -350,7 +349,7 @@ Public Class wsp_masivo
     Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
         ' Asegurarse de que se hizo clic en una celda válida
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-            ' Obtener el valor de la celda (ajusta el número de columna según tus necesidades)
+            ' Obtener el valor de la celda
             Dim valorCelda As String = DataGridView1.Rows(e.RowIndex).Cells(2).Value.ToString()
 
             ' Mostrar el valor de la celda en el Label
@@ -550,7 +549,6 @@ Public Class wsp_masivo
 
                             Continue For
                         Catch ex As NoSuchElementException
-                            'AGREGADO PARA QUE SEA MAS RAPIDO-NRO OK
                             Logger.LogError("NUMERO OK" & numero)
 
                         End Try
@@ -571,7 +569,7 @@ Public Class wsp_masivo
                         Thread.Sleep(TimeSpan.FromSeconds(1))
 
 
-                        ''Empecemos aqui. EL ENVIO CON IMAGEN MEDIA VA AQUI.
+                        ' Adjuntar la imagen o el video con el mensaje como descripción
                         If CheckBox1.CheckState <> CheckState.Unchecked Then
                             ' Esperar a que aparezcan las opciones de adjuntos
                             Dim clipBtn As IWebElement = driver.FindElement(By.XPath("//span[@data-icon='plus']"))
@@ -627,7 +625,7 @@ Public Class wsp_masivo
 
                     Catch ex As WebDriverException
                         driver.Quit()
-                        Logger.LogError("Error se encontro navegador abierto:" + ex.Message.ToString())
+                        Logger.LogError("Error se encontro navegador abierto:" + ex.Message)
 
                         MessageBox.Show("Error en navegador, se encuentra cerrado, vuelva a intentar.")
 
@@ -654,7 +652,7 @@ Public Class wsp_masivo
             ' The browser holds the fixed profile, so it is closed before the reference is dropped.
             If driver IsNot Nothing Then driver.Quit()
             driver = Nothing
-            Logger.LogError("error envio: " + ex.Message.ToString())
+            Logger.LogError("error envio: " + ex.Message)
         End Try
     End Sub
 
