@@ -363,7 +363,7 @@ Public Class wsp_masivo
     ''' <summary>
     ''' Control characters pass so Backspace still works; any other non-digit key is dropped.
     ''' </summary>
-    Private Sub txtheighimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtheightimagen.KeyPress
+    Private Sub txtheightimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtheightimagen.KeyPress
         ' Permitir solo números en el campo de texto
         If Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             ' Marcar el evento como manejado para que el carácter no sea ingresado
@@ -371,7 +371,7 @@ Public Class wsp_masivo
         End If
     End Sub
 
-    Private Sub txtwithimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtwidthimagen.KeyPress
+    Private Sub txtwidthimagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtwidthimagen.KeyPress
         ' Permitir solo números en el campo de texto
         If Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             ' Marcar el evento como manejado para que el carácter no sea ingresado
